@@ -134,6 +134,15 @@ Module QuestionFunctions
     End Sub
 
     ''' <summary>
+    ''' Fits the label's height to its text wrapped at the label's width.
+    ''' </summary>
+    Sub AutoSizeLabel(ByVal TheLabel As Label)
+        Dim LabelGraphics As Graphics = TheLabel.CreateGraphics()
+        TheLabel.Height = CInt(Math.Ceiling(LabelGraphics.MeasureString(TheLabel.Text, TheLabel.Font, TheLabel.Width).Height))
+        LabelGraphics.Dispose()
+    End Sub
+
+    ''' <summary>
     ''' Stacks the three answer boxes in random order by swapping their Top values six times. A swap
     ''' may pick the same slot twice and do nothing.
     ''' </summary>

@@ -3,7 +3,7 @@ Imports System.IO
 Module StartUp
 
     Sub Main(ByVal sArgs() As String)
-        AppDir = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
+        AppDir = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location)
         Randomize()
 
         My.Forms.frmMain.Show()

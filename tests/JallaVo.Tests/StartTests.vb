@@ -1,0 +1,17 @@
+Public Class StartTests
+
+    <Fact>
+    Sub StartLoadsUserCatalogueAndEmptyStatistics()
+        Run(Sub()
+                Assert.Equal("Learner", Config.CurrentUser)
+                Assert.Equal("B", Config.UserClass)
+                Assert.Equal("Sample.sdf", Config.QuestionFileName)
+                Assert.Equal("Sample Catalogue", CurrentDatabase.QuestionsName)
+                Assert.Equal({"B", "A"}, ClassList)
+                Assert.Equal(8L, Scalar("Stats.sdf", "SELECT COUNT(*) FROM Stats WHERE QuestionCat IS NULL"))
+                Assert.Equal(2L, Scalar("Stats.sdf", "SELECT COUNT(*) FROM Stats WHERE QuestionCat IN ('GlobalStats', 'QuestionPackStats')"))
+                Assert.Equal("User - Learner", Global.JallaVo.My.Forms.frmMain.btnUser.Text)
+            End Sub)
+    End Sub
+
+End Class
