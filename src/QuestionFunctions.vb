@@ -104,6 +104,8 @@ Module QuestionFunctions
         CurrentQuestion.MistakePoints = AllQuestions(QuestionID).MistakePoints
         CurrentQuestion.PictureExists = AllQuestions(QuestionID).PictureExists
         CurrentQuestion.AnswerByte = AllQuestions(QuestionID).AnswerByte
+        CurrentQuestion.Picture = AllQuestions(QuestionID).Picture
+        frmFahrschule.pcbPic.Image = CurrentQuestion.Picture
 
 
         frmFahrschule.lblQuestion.Visible = True
@@ -448,8 +450,7 @@ Module QuestionFunctions
     End Sub
 
     ''' <summary>
-    ''' Loads one question by ID into AllQuestions and shows its picture, or dummy.jpg when it has
-    ''' none.
+    ''' Loads one question by ID into AllQuestions with its picture, or dummy.jpg when it has none.
     ''' </summary>
     Sub LoadAQuestion(ByVal QuestionID As Integer)
 
@@ -505,10 +506,10 @@ Module QuestionFunctions
                 xx.Close()
                 picStream.Close()
 
-                frmFahrschule.pcbPic.Image = New Bitmap(AppDir & "\TempPic.jpg")
+                AllQuestions(ActualRecord).Picture = New Bitmap(Path.Combine(AppDir, "TempPic.jpg"))
             Else
                 AllQuestions(ActualRecord).PictureExists = False
-                frmFahrschule.pcbPic.Image = New Bitmap(AppDir & "\dummy.jpg")
+                AllQuestions(ActualRecord).Picture = New Bitmap(Path.Combine(AppDir, "dummy.jpg"))
             End If
 
             If ActualRecord < MaxRecords Then
@@ -633,7 +634,7 @@ Module QuestionFunctions
 
         If QuestionPackWrongQuestions > 0 Then
 
-            For i = 0 To MinimumRules
+            For i = 0 To MinimumRules - 1
                 StringArray = Split(QuestionPackPassedRules(i), "-")
 
                 If QuestionPackWrongQuestions = CDbl(StringArray(0)) Then

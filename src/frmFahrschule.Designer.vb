@@ -22,6 +22,8 @@ Partial Class frmFahrschule
      Private Sub InitializeComponent()
         Me.mainMenu1 = New System.Windows.Forms.MainMenu
         Me.MenuOpen = New System.Windows.Forms.MenuItem
+        Me.MenuQuestionInfo = New System.Windows.Forms.MenuItem
+        Me.MenuLoadQuestion = New System.Windows.Forms.MenuItem
         Me.MenuDebug = New System.Windows.Forms.MenuItem
         Me.MenuItem2 = New System.Windows.Forms.MenuItem
         Me.MenuExit = New System.Windows.Forms.MenuItem
@@ -47,10 +49,20 @@ Partial Class frmFahrschule
         '
         'MenuOpen
         '
+        Me.MenuOpen.MenuItems.Add(Me.MenuQuestionInfo)
+        Me.MenuOpen.MenuItems.Add(Me.MenuLoadQuestion)
         Me.MenuOpen.MenuItems.Add(Me.MenuDebug)
         Me.MenuOpen.MenuItems.Add(Me.MenuItem2)
         Me.MenuOpen.MenuItems.Add(Me.MenuExit)
         Me.MenuOpen.Text = "Menu"
+        '
+        'MenuQuestionInfo
+        '
+        Me.MenuQuestionInfo.Text = "Question Info"
+        '
+        'MenuLoadQuestion
+        '
+        Me.MenuLoadQuestion.Text = "Load Question"
         '
         'MenuDebug
         '
@@ -199,6 +211,8 @@ Partial Class frmFahrschule
     Friend WithEvents MenuConfig As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuDebug As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuQuestionInfo As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuLoadQuestion As System.Windows.Forms.MenuItem
     Friend WithEvents txtDebug As System.Windows.Forms.TextBox
     Friend WithEvents txtTemp As System.Windows.Forms.TextBox
 End Class

@@ -111,10 +111,10 @@ Public Class frmFahrschule
     End Sub
 
     ''' <summary>
-    ''' The tick toggles only while answers are unchecked. Moving focus away lets the next tap on
-    ''' the same answer raise GotFocus again.
+    ''' A click on an answer ticks or unticks it, only while answers are unchecked. The focus then
+    ''' moves to the picture, away from the answer's text.
     ''' </summary>
-    Private Sub txtAnswer1_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAnswer1.GotFocus
+    Private Sub txtAnswer1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAnswer1.Click
         If lblCheck.ForeColor = Color.Black Then
             TicketAnswers(1) = Not TicketAnswers(1)
             ColorAnswerLabels()
@@ -122,7 +122,7 @@ Public Class frmFahrschule
         pcbPic.Focus()
     End Sub
 
-    Private Sub txtAnswer2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAnswer2.GotFocus
+    Private Sub txtAnswer2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAnswer2.Click
         If lblCheck.ForeColor = Color.Black Then
             TicketAnswers(2) = Not TicketAnswers(2)
             ColorAnswerLabels()
@@ -130,7 +130,7 @@ Public Class frmFahrschule
         pcbPic.Focus()
     End Sub
 
-    Private Sub txtAnswer3_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAnswer3.GotFocus
+    Private Sub txtAnswer3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAnswer3.Click
         If lblCheck.ForeColor = Color.Black Then
             TicketAnswers(3) = Not TicketAnswers(3)
             ColorAnswerLabels()
@@ -143,7 +143,7 @@ Public Class frmFahrschule
         Me.Visible = False
     End Sub
 
-    Private Sub MenuQuestionInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuQuestionInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuQuestionInfo.Click
         MsgBox( _
              "ID:" & CurrentQuestion.ID & ControlChars.CrLf & _
              "RightCode:" & CurrentQuestion.AnswerByte & ControlChars.CrLf & _
@@ -161,7 +161,7 @@ Public Class frmFahrschule
 
     End Sub
 
-    Private Sub MenuLoadQuestion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MenuLoadQuestion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuLoadQuestion.Click
 
         Dim intWhichQuestion As String
 

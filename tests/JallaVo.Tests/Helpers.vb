@@ -18,6 +18,7 @@ Module Helpers
                 Try
                     AppDir = CopyData()
                     Config = New MyConfig()
+                    AppForms.frmMain.Show()
                     SetStartUp()
                     body()
                 Catch ex As Exception
@@ -33,6 +34,15 @@ Module Helpers
         worker.Join()
         If failure IsNot Nothing Then Throw New Exception(failure.ToString(), failure)
     End Sub
+
+    ''' <summary>
+    ''' The program's forms on this thread, as its own code reaches them.
+    ''' </summary>
+    ReadOnly Property AppForms As Global.JallaVo.My.MyProject.MyForms
+        Get
+            Return Global.JallaVo.My.Forms
+        End Get
+    End Property
 
     Function CopyData() As String
         Dim source As String = AppDomain.CurrentDomain.BaseDirectory

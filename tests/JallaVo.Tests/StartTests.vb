@@ -10,7 +10,7 @@ Public Class StartTests
                 Assert.Equal({"B", "A"}, ClassList)
                 Assert.Equal(8L, Scalar("Stats.sdf", "SELECT COUNT(*) FROM Stats WHERE QuestionCat IS NULL"))
                 Assert.Equal(2L, Scalar("Stats.sdf", "SELECT COUNT(*) FROM Stats WHERE QuestionCat IN ('GlobalStats', 'QuestionPackStats')"))
-                Assert.Equal("User - Learner", Global.JallaVo.My.Forms.frmMain.btnUser.Text)
+                Assert.Equal("User - Learner", AppForms.frmMain.btnUser.Text)
             End Sub)
     End Sub
 
