@@ -16,6 +16,7 @@ Module Config_Functions
             frmConfig.cmbUserDatabase.Items.Add(eFile.Name)
         Next
         frmConfig.cmbUserDatabase.Text = Config.QuestionFileName
+        frmConfig.chkUserShowStartup.Checked = Config.UsersScreenStartUp
     End Sub
 
     Sub LoadTXTConfig()

@@ -36,6 +36,8 @@ Module StartUp
             My.Forms.frmSplash.pgbPart.Value = 0
             My.Forms.frmSplash.lblSplash.Text = "Loading Config..."
             Application.DoEvents()
+            ' A reload on another catalogue must not show the questions read from the last one.
+            Array.Clear(AllQuestions, 0, AllQuestions.Length)
             LoadConfig()
             My.Forms.frmSplash.pgbAll.Value += 1
             My.Forms.frmSplash.lblSplash.Text = "Loading Usernames..."

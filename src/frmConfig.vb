@@ -48,6 +48,12 @@ Public Class frmConfig
         Con = New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & SQLFile & ";")
         Con.Open()
 
+        ' The splash bar still stands where the last load left it, so it starts again from 0 with
+        ' one step for each Config row of this catalogue.
+        CMD = New System.Data.SqlServerCe.SqlCeCommand("SELECT COUNT(*) FROM Config", Con)
+        frmSplash.pgbPart.Maximum = CMD.ExecuteScalar
+        frmSplash.pgbPart.Value = 0
+
         S = "SELECT * FROM Config"
         CMD = New System.Data.SqlServerCe.SqlCeCommand(S, Con)
         DR = CMD.ExecuteReader

@@ -182,6 +182,7 @@ Public Class frmUsers
         DatabaseConnection.Close()
         'Save CurrentUSer
         Config.CurrentUser = newUsername
+        SaveTXTConfig()
         LoadUserNames()
     End Sub
 End Class

@@ -66,10 +66,11 @@ Module Helpers
     End Function
 
     ''' <summary>
-    ''' Raises a control's event through its protected On... method, as a click or a key does.
+    ''' Raises a control's or timer's event through its protected On... method, as a click, a key or
+    ''' a tick does.
     ''' </summary>
-    Sub Raise(ByVal target As Control, ByVal onMethod As String, ByVal args As EventArgs)
-        GetType(Control).GetMethod(onMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
+    Sub Raise(ByVal target As Object, ByVal onMethod As String, ByVal args As EventArgs)
+        target.GetType().GetMethod(onMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {args})
     End Sub
 
     ''' <summary>
