@@ -1,7 +1,6 @@
 ' Stand-in for SQL Server Compact's System.Data.SqlServerCe, which is a Windows-native engine that
 ' no registry here serves. It keeps the members that JallaVo calls and hands the work to SQLite
 ' through Mono.Data.Sqlite: the .sdf files are SQLite databases and the program's SQL runs as it is.
-Imports System.Collections.Generic
 Imports System.Data.Common
 Imports Mono.Data.Sqlite
 

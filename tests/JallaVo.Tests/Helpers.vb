@@ -27,6 +27,7 @@ Module Helpers
                     For Each openForm As Form In Application.OpenForms.Cast(Of Form)().ToList()
                         openForm.Dispose()
                     Next
+                    Directory.Delete(AppDir, True)
                 End Try
             End Sub)
         worker.SetApartmentState(ApartmentState.STA)
