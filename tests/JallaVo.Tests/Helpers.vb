@@ -31,8 +31,9 @@ Module Helpers
                 End Try
             End Sub)
         worker.SetApartmentState(ApartmentState.STA)
+        worker.IsBackground = True
         worker.Start()
-        worker.Join()
+        If Not worker.Join(TimeSpan.FromMinutes(2)) Then Throw New TimeoutException("The test did not end.")
         If failure IsNot Nothing Then Throw New Exception(failure.ToString(), failure)
     End Sub
 
@@ -76,8 +77,8 @@ Module Helpers
 
     ''' <summary>
     ''' Runs the action and answers each modal dialog that it opens with the next reply: a text is
-    ''' typed into an InputBox and confirmed, a DialogResult closes a message. Gives the dialogs'
-    ''' titles.
+    ''' typed into an InputBox and confirmed, a DialogResult closes a message; a dialog past the
+    ''' replies is cancelled. Gives the dialogs' titles.
     ''' </summary>
     Function Answering(ByVal action As Action, ByVal ParamArray replies() As Object) As List(Of String)
         Dim titles As New List(Of String)
@@ -86,10 +87,10 @@ Module Helpers
         AddHandler ticker.Tick,
             Sub()
                 Dim dialog As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Modal AndAlso f.Visible AndAlso Not answered.Contains(f))
-                If dialog Is Nothing OrElse titles.Count = replies.Length Then Return
+                If dialog Is Nothing Then Return
                 answered.Add(dialog)
                 titles.Add(dialog.Text)
-                Dim reply As Object = replies(titles.Count - 1)
+                Dim reply As Object = If(titles.Count > replies.Length, DialogResult.Cancel, replies(titles.Count - 1))
                 If TypeOf reply Is String Then
                     dialog.Controls.OfType(Of TextBox)().First().Text = CStr(reply)
                     reply = DialogResult.OK
