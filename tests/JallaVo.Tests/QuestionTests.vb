@@ -1,12 +1,22 @@
 Public Class QuestionTests
 
+    Private Function AnswerBoxes() As TextBox()
+        Return {AppForms.frmFahrschule.txtAnswer1, AppForms.frmFahrschule.txtAnswer2, AppForms.frmFahrschule.txtAnswer3}
+    End Function
+
+    ''' <summary>
+    ''' Whether the question's AnswerByte marks the answer box at this index (0 to 2) right.
+    ''' </summary>
+    Private Function IsRight(ByVal index As Integer) As Boolean
+        Return ((CurrentQuestion.AnswerByte >> index) And 1) = 1
+    End Function
+
     ''' <summary>
     ''' Clicks the answer boxes that the question's AnswerByte marks right, or those it marks wrong.
     ''' </summary>
     Private Sub Tick(ByVal right As Boolean)
-        Dim boxes() As TextBox = {AppForms.frmFahrschule.txtAnswer1, AppForms.frmFahrschule.txtAnswer2, AppForms.frmFahrschule.txtAnswer3}
         For i As Integer = 0 To 2
-            If ((CurrentQuestion.AnswerByte >> i) And 1) = If(right, 1, 0) Then Raise(boxes(i), "OnClick", EventArgs.Empty)
+            If IsRight(i) = right Then Raise(AnswerBoxes()(i), "OnClick", EventArgs.Empty)
         Next
     End Sub
 
@@ -49,9 +59,8 @@ Public Class QuestionTests
                 Tick(False)
                 screen.MenuOK.PerformClick()
                 Assert.Equal("WRONG!", screen.lblCheck.Text)
-                Dim boxes() As TextBox = {screen.txtAnswer1, screen.txtAnswer2, screen.txtAnswer3}
                 For i As Integer = 0 To 2
-                    Assert.Equal(If(((CurrentQuestion.AnswerByte >> i) And 1) = 1, Color.Gray, Color.White), boxes(i).BackColor)
+                    Assert.Equal(If(IsRight(i), Color.Gray, Color.White), AnswerBoxes()(i).BackColor)
                 Next
                 Assert.Equal(points + CurrentQuestion.MistakePoints, GlobalStatistik.FehlerPunkte)
                 Assert.Equal(1L, StatsOf("StatsWrong", "QuestionCat IS NULL AND QuestionID = " & CurrentQuestion.ID))
