@@ -115,7 +115,7 @@ Public Class frmUsers
         Config.CurrentUser = CStr(lstUsers.SelectedItem)
         SaveTXTConfig()
         LoadUserNames()
-        LoadSQLUserConfig()
+        SetStartUp()
         Me.Visible = False
     End Sub
 

@@ -28,10 +28,27 @@ Public Class UsersTests
                 Assert.Equal("User - Anna", AppForms.frmMain.btnUser.Text)
                 Assert.Equal(8L, Scalar("Stats.sdf", "SELECT COUNT(*) FROM Stats WHERE QuestionCat IS NULL AND UserID = " & Config.CurrentUserID))
 
+                ' Tom's catalogue has another question 8 and a mixture of three slots.
+                File.Copy(Path.Combine(AppDir, "Catalogs", "Sample.sdf"), Path.Combine(AppDir, "Catalogs", "Other.sdf"))
+                Scalar("Catalogs/Other.sdf", "UPDATE Questions SET Question = 'Other' WHERE ID = 8; DELETE FROM QuestionMixture WHERE QuestionNumber = 4; UPDATE Config SET ""Option"" = '3' WHERE ConfigName = 'QuestionMixtureCount'")
+                Scalar("Stats.sdf", "INSERT INTO Users (Username, UserClass, CurrentQuestionFile) VALUES ('Tom', 'B', 'Other.sdf')")
+                LoadUserNames()
+                AppForms.frmMain.btnTraining.PerformClick()
+                Answering(AddressOf AppForms.frmFahrschule.MenuLoadQuestion.PerformClick, "8")
+                AppForms.frmFahrschule.Close()
+                users.lstUsers.SelectedItem = "Tom"
+                users.MenuItemOK.PerformClick()
+                Assert.Equal("User - Tom", AppForms.frmMain.btnUser.Text)
+                AppForms.frmMain.btnTraining.PerformClick()
+                Answering(AddressOf AppForms.frmFahrschule.MenuLoadQuestion.PerformClick, "8")
+                Assert.Equal("Other", CurrentQuestion.Question)
+                Assert.Equal(3, QuestionPackCount)
+
                 users.lstUsers.SelectedItem = "Learner"
                 users.MenuItemOK.PerformClick()
                 Assert.Equal("Learner", ConfigLines()(0))
                 Assert.Equal(1, Config.CurrentUserID)
+                Assert.Equal(4, QuestionPackCount)
                 Assert.False(users.Visible)
             End Sub)
     End Sub
