@@ -178,9 +178,9 @@ Public Class frmFahrschule
         pcbPic.Height = fraPic.Height - (0.0783132530120482 * fraPic.Height)
         ' Keeps the designer's 240 x 153 aspect, so a 153 height gives a 240 width.
         pcbPic.Width = (pcbPic.Height * 240) / 153
-        pcbPic.Left = (Me.Width / 2) - (pcbPic.Width / 2)
-        txtAnswer1.Width = Me.Width
-        txtAnswer2.Width = Me.Width
-        txtAnswer3.Width = Me.Width
+        pcbPic.Left = (Me.ClientSize.Width / 2) - (pcbPic.Width / 2)
+        txtAnswer1.Width = Me.ClientSize.Width
+        txtAnswer2.Width = Me.ClientSize.Width
+        txtAnswer3.Width = Me.ClientSize.Width
     End Sub
 End Class

@@ -126,9 +126,9 @@ Public Class frmMain
         '''''''''''''''''''''
         'Sets the size of the main menu buttons
         '''''''''''''''''''''
-        Dim ButtonHeight As Integer = Int((Me.Height - (Me.Height / 8)) / 7)
-        Dim ButtonWidth As Integer = Int(Me.Width - (Me.Width / 20))
-        Dim ButtonSpacing As Integer = Int((Me.Height - (ButtonHeight * 7)) / 8)
+        Dim ButtonHeight As Integer = Int((Me.ClientSize.Height - (Me.ClientSize.Height / 8)) / 7)
+        Dim ButtonWidth As Integer = Int(Me.ClientSize.Width - (Me.ClientSize.Width / 20))
+        Dim ButtonSpacing As Integer = Int((Me.ClientSize.Height - (ButtonHeight * 7)) / 8)
 
         btnPrüfung.Height = ButtonHeight
         btnTraining.Height = ButtonHeight
@@ -161,12 +161,12 @@ Public Class frmMain
 
         ' The half-difference is a Double, so it is rounded when stored, not truncated. For Width
         ' 240: the button width is 228 and Left is 6.
-        btnPrüfung.Left = (Me.Width - ButtonWidth) / 2
-        btnTraining.Left = (Me.Width - ButtonWidth) / 2
-        btnPlates.Left = (Me.Width - ButtonWidth) / 2
-        btnStats.Left = (Me.Width - ButtonWidth) / 2
-        btnUser.Left = (Me.Width - ButtonWidth) / 2
-        btnConfig.Left = (Me.Width - ButtonWidth) / 2
-        btnAbout.Left = (Me.Width - ButtonWidth) / 2
+        btnPrüfung.Left = (Me.ClientSize.Width - ButtonWidth) / 2
+        btnTraining.Left = (Me.ClientSize.Width - ButtonWidth) / 2
+        btnPlates.Left = (Me.ClientSize.Width - ButtonWidth) / 2
+        btnStats.Left = (Me.ClientSize.Width - ButtonWidth) / 2
+        btnUser.Left = (Me.ClientSize.Width - ButtonWidth) / 2
+        btnConfig.Left = (Me.ClientSize.Width - ButtonWidth) / 2
+        btnAbout.Left = (Me.ClientSize.Width - ButtonWidth) / 2
     End Sub
 End Class

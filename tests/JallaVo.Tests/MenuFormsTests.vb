@@ -59,25 +59,28 @@ Public Class MenuFormsTests
     Sub MainMenuQuestionScreenAndSplashLayThemselvesOutWhenResized()
         Run(Sub()
                 Dim main As frmMain = AppForms.frmMain
-                ' The buttons fill the window's outer height, which the form would scroll; the layout
-                ' is read without scrolling.
-                main.AutoScroll = False
-                main.Size = New Size(300, 400)
                 Dim buttons() As Button = {main.btnPrüfung, main.btnTraining, main.btnPlates, main.btnStats, main.btnUser, main.btnConfig, main.btnAbout}
+                For Each b As Button In buttons
+                    Assert.True(main.ClientRectangle.Contains(b.Bounds), b.Name)
+                Next
+                main.ClientSize = New Size(300, 400)
                 For i As Integer = 0 To 6
                     Assert.Equal(New Rectangle(8, 6 * (i + 1) + 50 * i, 285, 50), buttons(i).Bounds)
                 Next
 
                 Dim screen As frmFahrschule = AppForms.frmFahrschule
                 AppForms.frmMain.btnTraining.PerformClick()
-                screen.Size = New Size(400, 300)
+                Assert.True(screen.ClientRectangle.Contains(screen.fraAnswers.Bounds))
+                Assert.Equal(screen.ClientSize.Width, screen.txtAnswer3.Width)
+                screen.ClientSize = New Size(400, 300)
                 Assert.Equal(New Rectangle(80, screen.pcbPic.Top, 240, 153), screen.pcbPic.Bounds)
                 Assert.Equal(400, screen.txtAnswer3.Width)
 
                 Dim splash As frmSplash = AppForms.frmSplash
+                Assert.True(splash.ClientRectangle.Contains(splash.pgbPart.Bounds))
                 splash.WindowState = FormWindowState.Normal
                 splash.Show()
-                splash.Size = New Size(300, 400)
+                splash.ClientSize = New Size(300, 400)
                 Assert.Equal(New Rectangle(3, 400 - splash.pgbPart.Height - 3, 294, splash.pgbPart.Height), splash.pgbPart.Bounds)
                 Assert.Equal(splash.pgbPart.Top - splash.pgbAll.Height - 3, splash.pgbAll.Top)
                 Assert.Equal(splash.pgbAll.Top - splash.lblSplash.Height - 3, splash.lblSplash.Top)
