@@ -114,7 +114,6 @@ Public Class frmUsers
         ' With nothing selected, CStr gives Nothing and that becomes the current user.
         Config.CurrentUser = CStr(lstUsers.SelectedItem)
         SaveTXTConfig()
-        LoadUserNames()
         SetStartUp()
         Me.Visible = False
     End Sub
