@@ -70,9 +70,8 @@ Module Config_Functions
         cmd = New SqlCeCommand(strSql, conn)
         conn.Open()
         ' The query sorts IDs in descending order, so ExecuteScalar returns the highest ID, not
-        ' the row count. An empty Questions table makes ExecuteScalar return Nothing, and ToString
-        ' then throws.
-        Config.MaxDataSet = cmd.ExecuteScalar.ToString
+        ' the row count. An empty Questions table makes ExecuteScalar return Nothing, which gives 0.
+        Config.MaxDataSet = cmd.ExecuteScalar
         conn.Close()
     End Sub
 
@@ -176,7 +175,8 @@ Module Config_Functions
         cmd = New SqlCeCommand(strSql, conn)
         r = cmd.ExecuteReader()
 
-        While r.Read
+        ' Without a reader, as when Stats.sdf could not be opened, the loop ends at once.
+        While r IsNot Nothing AndAlso r.Read
             frmUsers.lstUsers.Items.Add(r("Username").ToString)
         End While
 
@@ -246,7 +246,7 @@ Module Config_Functions
 
             strSql = "SELECT ID FROM Questions ORDER BY ID DESC"
             cmd = New SqlCeCommand(strSql, connQ)
-            Config.MaxDataSet = cmd.ExecuteScalar.ToString
+            Config.MaxDataSet = cmd.ExecuteScalar
 
             connQ.Close()
 

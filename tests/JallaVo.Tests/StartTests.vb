@@ -1,3 +1,5 @@
+Imports System.IO
+
 Public Class StartTests
 
     <Fact>
@@ -10,6 +12,22 @@ Public Class StartTests
                 Assert.Equal({"B", "A"}, ClassList)
                 Assert.Equal(8L, Scalar("Stats.sdf", "SELECT COUNT(*) FROM Stats WHERE QuestionCat IS NULL"))
                 Assert.Equal(2L, Scalar("Stats.sdf", "SELECT COUNT(*) FROM Stats WHERE QuestionCat IN ('GlobalStats', 'QuestionPackStats')"))
+                Assert.Equal("User - Learner", AppForms.frmMain.btnUser.Text)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Sub StartOnAnEmptyCatalogueAndAUserListWithoutStats()
+        Run(Sub()
+                Scalar("Catalogs/Sample.sdf", "DELETE FROM Questions")
+                Scalar("Stats.sdf", "DELETE FROM Stats")
+                SetStartUp()
+                Assert.Equal(0, Config.MaxDataSet)
+                Assert.Equal(2L, Scalar("Stats.sdf", "SELECT COUNT(*) FROM Stats"))
+
+                File.Delete(Path.Combine(AppDir, "Stats.sdf"))
+                LoadUserNames()
+                Assert.Empty(AppForms.frmUsers.lstUsers.Items)
                 Assert.Equal("User - Learner", AppForms.frmMain.btnUser.Text)
             End Sub)
     End Sub
