@@ -97,7 +97,7 @@ Public Class frmMain
         '''''''''''''
         'Loads the Reader data
         '''''''''''''
-        sqlcmReader.Read()
+        Dim HasStats As Boolean = sqlcmReader.Read()
         '''''''''''''
         'Loads the Querry for the Questionpacks
         '''''''''''''
@@ -107,11 +107,16 @@ Public Class frmMain
         sqlcCommand2.Parameters.AddWithValue("@UserID", CStr(Config.CurrentUserID))
         ' Both readers stay open on the one connection until the text below has read from each.
         Dim sqlcmReader2 As SqlCeDataReader = sqlcCommand2.ExecuteReader()
-        sqlcmReader2.Read()
+        HasStats = sqlcmReader2.Read() And HasStats
         '''''''''''''
         'Writes the Data to the Stats Object
         '''''''''''''
-        frmStats.txtStatsUserFile.Text = "File: " & Config.QuestionFileName & vbNewLine & "User: " & Config.CurrentUser & vbNewLine & "" & vbNewLine & "Questions taken: " & sqlcmReader.Item("StatsGesamt") & vbNewLine & "Questions right: " & sqlcmReader.Item("StatsRight") & vbNewLine & "Questions wrong: " & sqlcmReader.Item("StatsWrong") & vbNewLine & "Questions percentage right: " & sqlcmReader.Item("StatsRatio") & "%" & vbNewLine & "Last Question taken at: " & sqlcmReader.Item("CurrentDate") & vbNewLine & "" & vbNewLine & "Questionpacks taken: " & sqlcmReader2.Item("StatsGesamt") & vbNewLine & "Questionpacks right: " & sqlcmReader2.Item("StatsRight") & vbNewLine & "Questionpacks wrong: " & sqlcmReader2.Item("StatsWrong") & vbNewLine & "Questionpacks percentage right: " & sqlcmReader2.Item("StatsRatio") & "%" & vbNewLine & "Last QuestionPack taken at: " & sqlcmReader2.Item("CurrentDate")
+        If HasStats Then
+            frmStats.txtStatsUserFile.Text = "File: " & Config.QuestionFileName & vbNewLine & "User: " & Config.CurrentUser & vbNewLine & "" & vbNewLine & "Questions taken: " & sqlcmReader.Item("StatsGesamt") & vbNewLine & "Questions right: " & sqlcmReader.Item("StatsRight") & vbNewLine & "Questions wrong: " & sqlcmReader.Item("StatsWrong") & vbNewLine & "Questions percentage right: " & sqlcmReader.Item("StatsRatio") & "%" & vbNewLine & "Last Question taken at: " & sqlcmReader.Item("CurrentDate") & vbNewLine & "" & vbNewLine & "Questionpacks taken: " & sqlcmReader2.Item("StatsGesamt") & vbNewLine & "Questionpacks right: " & sqlcmReader2.Item("StatsRight") & vbNewLine & "Questionpacks wrong: " & sqlcmReader2.Item("StatsWrong") & vbNewLine & "Questionpacks percentage right: " & sqlcmReader2.Item("StatsRatio") & "%" & vbNewLine & "Last QuestionPack taken at: " & sqlcmReader2.Item("CurrentDate")
+        Else
+            ' Without its statistics rows the user has taken nothing in this file yet.
+            frmStats.txtStatsUserFile.Text = "File: " & Config.QuestionFileName & vbNewLine & "User: " & Config.CurrentUser & vbNewLine & "" & vbNewLine & "Questions taken: 0" & vbNewLine & "" & vbNewLine & "Questionpacks taken: 0"
+        End If
         '''''''''''''
         'Closes the Connection to the Database
         '''''''''''''

@@ -17,6 +17,10 @@ Public Class MenuFormsTests
                 Assert.Contains("Questions taken: 1" & vbNewLine & "Questions right: 0" & vbNewLine & "Questions wrong: 1", text)
                 Assert.Contains("Questionpacks taken: 0", text)
                 Assert.True(AppForms.frmStats.Visible)
+
+                Scalar("Stats.sdf", "DELETE FROM Stats")
+                AppForms.frmMain.btnStats.PerformClick()
+                Assert.Contains("Questions taken: 0", AppForms.frmStats.txtStatsUserFile.Text)
             End Sub)
     End Sub
 
