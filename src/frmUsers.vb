@@ -104,6 +104,12 @@ Public Class frmUsers
                 DatabaseCommand.Dispose()
                 DatabaseConnection.Close()
                 LoadUserNames()
+                ' A deleted current user gives way to the user that the list now selects.
+                If CStr(lstUsers.SelectedItem) <> Config.CurrentUser Then
+                    Config.CurrentUser = CStr(lstUsers.SelectedItem)
+                    SaveTXTConfig()
+                    SetStartUp()
+                End If
             End If
         Else
             MsgBox("You cannot delete the last user! Just add a new one then try to delete it again!", , "Error")
@@ -180,7 +186,7 @@ Public Class frmUsers
         DatabaseCommand.ExecuteNonQuery()
         DatabaseConnection.Close()
         'Save CurrentUSer
-        Config.CurrentUser = newUsername
+        If Config.CurrentUser = Username Then Config.CurrentUser = newUsername
         SaveTXTConfig()
         LoadUserNames()
     End Sub

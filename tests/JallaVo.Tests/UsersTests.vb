@@ -73,6 +73,12 @@ Public Class UsersTests
                 SetStartUp()
                 Assert.Equal(1, Config.CurrentUserID)
                 Assert.Equal("User - Lena", AppForms.frmMain.btnUser.Text)
+
+                AddUser("Anna")
+                users.lstUsers.SelectedItem = "Lena"
+                Answering(AddressOf users.MenuItemEditUser.PerformClick, "Lea")
+                Assert.Equal("Anna", Config.CurrentUser)
+                Assert.Equal("Anna", ConfigLines()(0))
             End Sub)
     End Sub
 
@@ -89,6 +95,14 @@ Public Class UsersTests
                 Answering(AddressOf users.mnuItemDeleteUser.PerformClick, DialogResult.Yes)
                 Assert.Equal({"Anna"}, users.lstUsers.Items.Cast(Of String)())
                 Assert.Equal(0L, Scalar("Stats.sdf", "SELECT COUNT(*) FROM Stats WHERE UserID = 1"))
+
+                AddUser("Tom")
+                users.lstUsers.SelectedItem = "Tom"
+                Answering(AddressOf users.mnuItemDeleteUser.PerformClick, DialogResult.Yes)
+                Assert.Equal("Anna", ConfigLines()(0))
+                Assert.Equal("User - Anna", AppForms.frmMain.btnUser.Text)
+                AppForms.frmMain.btnStats.PerformClick()
+                Assert.Contains("User: Anna" & vbNewLine & vbNewLine & "Questions taken: 0", AppForms.frmStats.txtStatsUserFile.Text)
 
                 Assert.Equal({"Error"}, Answering(AddressOf users.mnuItemDeleteUser.PerformClick, DialogResult.OK))
                 Assert.Equal(1L, UserCount())
