@@ -82,9 +82,9 @@ Module QuestionFunctions
     End Sub
 
     Sub QuestionToGUI(ByVal QuestionID As Integer)
-        ' ID 0 marks a slot that has not been loaded yet; only then is the row read from the
-        ' catalogue.
-        If AllQuestions(QuestionID).ID = 0 Then
+        ' A slot without its picture has not been loaded yet, or PreLoadQuestions filled it
+        ' without one; only then is the row read from the catalogue.
+        If AllQuestions(QuestionID).Picture Is Nothing Then
             LoadAQuestion(QuestionID)
         End If
 
@@ -499,14 +499,17 @@ Module QuestionFunctions
                 Dim blob As Byte()
 
                 blob = CType(reader("Picture"), Byte())
-                ' The picture is written to TempPic.jpg and the bitmap is built from that file.
-                Dim picStream As New FileStream(AppDir & "\TempPic.jpg", FileMode.OpenOrCreate, FileAccess.Write)
+                ' The picture is written to TempPic.jpg and the bitmap is copied from that file, so
+                ' the file is free again for the next picture.
+                Dim picStream As New FileStream(AppDir & "\TempPic.jpg", FileMode.Create, FileAccess.Write)
                 Dim xx As New BinaryWriter(picStream)
                 xx.Write(blob)
                 xx.Close()
                 picStream.Close()
 
-                AllQuestions(ActualRecord).Picture = New Bitmap(Path.Combine(AppDir, "TempPic.jpg"))
+                Using TempPic As New Bitmap(Path.Combine(AppDir, "TempPic.jpg"))
+                    AllQuestions(ActualRecord).Picture = New Bitmap(TempPic)
+                End Using
             Else
                 AllQuestions(ActualRecord).PictureExists = False
                 AllQuestions(ActualRecord).Picture = New Bitmap(Path.Combine(AppDir, "dummy.jpg"))

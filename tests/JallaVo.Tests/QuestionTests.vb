@@ -150,6 +150,10 @@ Public Class QuestionTests
                     Assert.Equal(CInt(id), CurrentQuestion.ID)
                     Assert.Equal(If(id = "1", 60, 240), screen.pcbPic.Image.Width)
                 Next
+
+                PreLoadQuestions()
+                Answering(AddressOf screen.MenuLoadQuestion.PerformClick, "4")
+                Assert.Equal(60, screen.pcbPic.Image.Width)
             End Sub)
     End Sub
 
