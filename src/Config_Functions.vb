@@ -102,6 +102,8 @@ Module Config_Functions
         strSql = "SELECT * FROM Config"
         cmd = New SqlCeCommand(strSql, conn)
         r = cmd.ExecuteReader()
+        ' Starts empty, so that no information of the last catalogue stays for this one.
+        CurrentDatabase = New MyDatabase()
 
         While r.Read
             '' Define Config - Select ConfigName

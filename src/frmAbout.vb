@@ -64,7 +64,13 @@ Public Class frmAbout
             Dim fnt As Font = New Font("Courier New", 8, FontStyle.Bold)
             Dim brush As Brush = New SolidBrush(Color.Green)
             BackBuffer.DrawString(DrawText, fnt, brush, 0, 0)
+            BackBuffer.Dispose()
+            fnt.Dispose()
+            brush.Dispose()
+            ' The last tick's image is released once the new one is shown.
+            Dim OldImage As Image = picTest.Image
             picTest.Image = TempImage
+            If OldImage IsNot Nothing Then OldImage.Dispose()
             picTest.Refresh()
         Catch
         End Try

@@ -54,6 +54,8 @@ Public Class frmConfig
         frmSplash.pgbPart.Maximum = CMD.ExecuteScalar
         frmSplash.pgbPart.Value = 0
 
+        ' Starts empty, so that no information of the last catalogue is shown for this one.
+        PublicVars_Structures.TempDatabase = New MyDatabase()
         S = "SELECT * FROM Config"
         CMD = New System.Data.SqlServerCe.SqlCeCommand(S, Con)
         DR = CMD.ExecuteReader
@@ -85,7 +87,7 @@ Public Class frmConfig
             frmSplash.pgbPart.Value = frmSplash.pgbPart.Value + 1
         Loop
 
-        ' A field whose row is absent keeps the previous catalogue's value.
+        ' A field whose row is absent stays empty.
         txtUserDatabaseInfo.Text = "" + PublicVars_Structures.TempDatabase.QuestionsName + "" + vbCrLf _
               + "Information: " + PublicVars_Structures.TempDatabase.QuestionsInformation _
               + vbCrLf + vbCrLf + "Creator: " + PublicVars_Structures.TempDatabase.CreatorName + vbCrLf _
