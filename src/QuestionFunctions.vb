@@ -226,10 +226,10 @@ Module QuestionFunctions
 
         Dim mycommand As SqlCeCommand
         Dim myreader As SqlCeDataReader
-        Dim myrColsBeforeQuestion As Integer
-        Dim myrcolsbeforeStat As Integer
-        Dim myrColsBeforeQuestionGlobal As Integer
-        Dim myrcolsbeforeStatGlobal As Integer
+        Dim RstatsGesamt As Integer
+        Dim RstatsRight As Integer
+        Dim GstatsGesamt As Integer
+        Dim GstatsRight As Integer
 
         Dim AnswerStatString As String
         Dim AnswerGlobalStatString As String
@@ -237,12 +237,12 @@ Module QuestionFunctions
         Dim Rwrong As Integer
         Dim Rgesamt As Integer
         Dim Rratio As Integer
-        Dim Rnewwrong As Integer
+        Dim Rnewright As Integer
 
         Dim Gwrong As Integer
         Dim Ggesamt As Integer
         Dim Gratio As Integer
-        Dim Gnewwrong As Integer
+        Dim Gnewright As Integer
 
 
         Dim mycommandGlobal As SqlCeCommand
@@ -280,19 +280,19 @@ Module QuestionFunctions
             QuestionStatistik.Richtig += 1
             GlobalStatistik.Richtig += 1
 
-            Rnewwrong = 1
+            Rnewright = 1
             Rgesamt = 1
-            myrcolsbeforeStat = myreader.Item("StatsRight")
-            myrcolsbeforeStat += Rnewwrong
-            myrColsBeforeQuestion = myreader.Item("StatsGesamt")
-            myrColsBeforeQuestion += Rgesamt
+            RstatsRight = myreader.Item("StatsRight")
+            RstatsRight += Rnewright
+            RstatsGesamt = myreader.Item("StatsGesamt")
+            RstatsGesamt += Rgesamt
 
-            Gnewwrong = 1
+            Gnewright = 1
             Ggesamt = 1
-            myrcolsbeforeStatGlobal = myreaderGlobal.Item("StatsRight")
-            myrcolsbeforeStatGlobal += Gnewwrong
-            myrColsBeforeQuestionGlobal = myreaderGlobal.Item("StatsGesamt")
-            myrColsBeforeQuestionGlobal += Ggesamt
+            GstatsRight = myreaderGlobal.Item("StatsRight")
+            GstatsRight += Gnewright
+            GstatsGesamt = myreaderGlobal.Item("StatsGesamt")
+            GstatsGesamt += Ggesamt
 
         Else
             frmFahrschule.lblCheck.Text = "WRONG!"
@@ -317,36 +317,36 @@ Module QuestionFunctions
             ColorAnswerLabels()
 
 
-            Rnewwrong = 0
+            Rnewright = 0
             Rgesamt = 1
-            myrcolsbeforeStat = myreader.Item("StatsRight")
-            myrColsBeforeQuestion = myreader.Item("StatsGesamt")
-            myrColsBeforeQuestion += Rgesamt
+            RstatsRight = myreader.Item("StatsRight")
+            RstatsGesamt = myreader.Item("StatsGesamt")
+            RstatsGesamt += Rgesamt
 
 
-            Gnewwrong = 0
+            Gnewright = 0
             Ggesamt = 1
-            myrcolsbeforeStatGlobal = myreaderGlobal.Item("StatsRight")
-            myrColsBeforeQuestionGlobal = myreaderGlobal.Item("StatsGesamt")
-            myrColsBeforeQuestionGlobal += Ggesamt
+            GstatsRight = myreaderGlobal.Item("StatsRight")
+            GstatsGesamt = myreaderGlobal.Item("StatsGesamt")
+            GstatsGesamt += Ggesamt
 
         End If
 
         ' Gesamt is at least 1 after the increment, so the division cannot be by zero. The ratio
         ' is a truncated percentage: 2 right of 3 gives Int(66.67) = 66.
-        Rwrong = myrColsBeforeQuestion - myrcolsbeforeStat
-        Rratio = Int(myrcolsbeforeStat / myrColsBeforeQuestion * 100)
-        Gwrong = myrColsBeforeQuestionGlobal - myrcolsbeforeStatGlobal
-        Gratio = Int(myrcolsbeforeStatGlobal / myrColsBeforeQuestionGlobal * 100)
+        Rwrong = RstatsGesamt - RstatsRight
+        Rratio = Int(RstatsRight / RstatsGesamt * 100)
+        Gwrong = GstatsGesamt - GstatsRight
+        Gratio = Int(GstatsRight / GstatsGesamt * 100)
 
         ' Stored as yyyyMMdd, e.g. 20240105, so the stored dates sort correctly as text.
         myDatum = Date.Today.ToString("yyyyMMdd")
 
         AnswerStatString = "UPDATE Stats SET StatsRight = @StatsRight, StatsWrong = @StatsWrong, StatsGesamt = @StatsGesamt, StatsRatio = @StatsRatio, CurrentDate = @CurrentDate WHERE QuestionID = @QuestionID AND QuestionFile = @QuestionFile AND UserID= @UserID"
         mycommand = New SqlCeCommand(AnswerStatString, Conn)
-        mycommand.Parameters.AddWithValue("@StatsRight", CStr(myrcolsbeforeStat))
+        mycommand.Parameters.AddWithValue("@StatsRight", CStr(RstatsRight))
         mycommand.Parameters.AddWithValue("@StatsWrong", CStr(Rwrong))
-        mycommand.Parameters.AddWithValue("@StatsGesamt", CStr(myrColsBeforeQuestion))
+        mycommand.Parameters.AddWithValue("@StatsGesamt", CStr(RstatsGesamt))
         mycommand.Parameters.AddWithValue("@StatsRatio", CStr(Rratio))
         mycommand.Parameters.AddWithValue("@CurrentDate", myDatum)
         mycommand.Parameters.AddWithValue("@QuestionID", CStr(CurrentQuestion.ID))
@@ -356,9 +356,9 @@ Module QuestionFunctions
 
         AnswerGlobalStatGlobalString = "UPDATE Stats SET StatsRight = @StatsRight, StatsWrong = @StatsWrong, StatsGesamt = @StatsGesamt, StatsRatio = @StatsRatio, CurrentDate = @CurrentDate WHERE QuestionCat = 'GlobalStats' AND QuestionFile = @QuestionFile AND UserID= @UserID"
         mycommand = New SqlCeCommand(AnswerGlobalStatGlobalString, Conn)
-        mycommand.Parameters.AddWithValue("@StatsRight", CStr(myrcolsbeforeStatGlobal))
+        mycommand.Parameters.AddWithValue("@StatsRight", CStr(GstatsRight))
         mycommand.Parameters.AddWithValue("@StatsWrong", CStr(Gwrong))
-        mycommand.Parameters.AddWithValue("@StatsGesamt", CStr(myrColsBeforeQuestionGlobal))
+        mycommand.Parameters.AddWithValue("@StatsGesamt", CStr(GstatsGesamt))
         mycommand.Parameters.AddWithValue("@StatsRatio", CStr(Gratio))
         mycommand.Parameters.AddWithValue("@CurrentDate", myDatum)
         mycommand.Parameters.AddWithValue("@QuestionFile", Config.QuestionFileName & "")
@@ -502,9 +502,9 @@ Module QuestionFunctions
                 ' The picture is written to TempPic.jpg and the bitmap is copied from that file, so
                 ' the file is free again for the next picture.
                 Dim picStream As New FileStream(AppDir & "\TempPic.jpg", FileMode.Create, FileAccess.Write)
-                Dim xx As New BinaryWriter(picStream)
-                xx.Write(blob)
-                xx.Close()
+                Dim picWriter As New BinaryWriter(picStream)
+                picWriter.Write(blob)
+                picWriter.Close()
                 picStream.Close()
 
                 Using TempPic As New Bitmap(Path.Combine(AppDir, "TempPic.jpg"))
