@@ -26,10 +26,8 @@ Module Config_Functions
         Config.CurrentUser = ConfigFile.ReadLine
 
         '' --- Startup Screen
-        Dim Tmp As String
-        Tmp = ConfigFile.ReadLine
         ' Any other value, including Nothing from a missing second line, selects the main screen.
-        If Tmp = "showUsers" Then
+        If ConfigFile.ReadLine = "showUsers" Then
             Config.UsersScreenStartUp = True
         Else
             Config.UsersScreenStartUp = False
@@ -265,7 +263,7 @@ Module Config_Functions
 
             '' Write 0 to every Statistic for the current selected User
             For i As Integer = 1 To Config.MaxDataSet
-                strSql = SQLInsertText(1) & CStr(i) & SQLInsertText(2)
+                strSql = SQLInsertText(1) & i & SQLInsertText(2)
                 cmd = New SqlCeCommand(strSql, conn)
                 cmd.Parameters.AddWithValue("@QuestionFile", If(Config.QuestionFileName, ""))
                 cmd.ExecuteNonQuery()

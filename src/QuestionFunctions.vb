@@ -44,11 +44,9 @@ Module QuestionFunctions
         Dim SQLCommand As SqlCeCommand
         Dim Connection As SqlCeConnection = Nothing
         Dim QuestionFileToOpen As String
-        Dim OrderString As String
         Dim QuestionID As Integer
 
         QuestionFileToOpen = AppDir & "\Catalogs\" & Config.QuestionFileName
-        OrderString = ""
 
         Connection = New SqlCeConnection("Data Source=" & QuestionFileToOpen)
         Connection.Open()
@@ -123,14 +121,14 @@ Module QuestionFunctions
 
         ' Each pair shows this question's counter, then the global one: G total, R right, F wrong,
         ' P test error points, % ratio.
-        frmFahrschule.lblCheck.Text = "G[" & CStr(AllStatistiks(QuestionID).Gesamt) & "\" & CStr(GlobalStatistik.Gesamt) & "] R[" & CStr(AllStatistiks(QuestionID).Richtig) & "\" & CStr(GlobalStatistik.Richtig) & "] F[" & CStr(AllStatistiks(QuestionID).Falsch) & "\" & CStr(GlobalStatistik.Falsch) & "] P[" & CStr(GlobalStatistik.TestFehler) & "\" & CStr(GlobalStatistik.FehlerPunkte) & "] %[" & CStr(AllStatistiks(QuestionID).Ratio) & "\" & CStr(GlobalStatistik.Ratio) & "] "
+        frmFahrschule.lblCheck.Text = "G[" & AllStatistiks(QuestionID).Gesamt & "\" & GlobalStatistik.Gesamt & "] R[" & AllStatistiks(QuestionID).Richtig & "\" & GlobalStatistik.Richtig & "] F[" & AllStatistiks(QuestionID).Falsch & "\" & GlobalStatistik.Falsch & "] P[" & GlobalStatistik.TestFehler & "\" & GlobalStatistik.FehlerPunkte & "] %[" & AllStatistiks(QuestionID).Ratio & "\" & GlobalStatistik.Ratio & "] "
         frmFahrschule.txtAnswer1.Text = AllQuestions(QuestionID).Answer1
         frmFahrschule.txtAnswer2.Text = AllQuestions(QuestionID).Answer2
         frmFahrschule.txtAnswer3.Text = AllQuestions(QuestionID).Answer3
 
         ' Collapses blank lines in the question text to single line breaks before sizing the
         ' label.
-        frmFahrschule.lblQuestion.Text = CStr(AllQuestions(QuestionID).ID & ". " & Replace(AllQuestions(QuestionID).Question, vbCrLf & vbCrLf, vbCrLf) & " ")
+        frmFahrschule.lblQuestion.Text = AllQuestions(QuestionID).ID & ". " & Replace(AllQuestions(QuestionID).Question, vbCrLf & vbCrLf, vbCrLf) & " "
         AutoSizeLabel(frmFahrschule.lblQuestion)
 
     End Sub
@@ -538,12 +536,10 @@ Module QuestionFunctions
         Dim SQLCommand As SqlCeCommand
         Dim Connection As SqlCeConnection = Nothing
         Dim QuestionFileToOpen As String
-        Dim OrderString As String
         Dim QuestionID As Integer
         Dim i As Integer
 
         QuestionFileToOpen = AppDir & "\Catalogs\" & Config.QuestionFileName
-        OrderString = ""
 
         Connection = New SqlCeConnection("Data Source=" & QuestionFileToOpen)
         Connection.Open()
@@ -555,7 +551,7 @@ Module QuestionFunctions
             ' One numbered parameter per earlier slot, @Used1 up to the slot before the current
             ' one; the same numbering is bound below.
             For i = 1 To CurrentQuestionDataSet - 1
-                SQLString = SQLString & " AND NOT ID = @Used" & CStr(i)
+                SQLString = SQLString & " AND NOT ID = @Used" & i
             Next
         End If
 
@@ -603,7 +599,7 @@ Module QuestionFunctions
         StringOrder = ""
         ' Next(1, 10) returns 1 to 9, so the first three orders each come up 2 times in 9 and the
         ' ratio order 3 times in 9.
-        OrderType = CInt(Rand.Next(1, 10))
+        OrderType = Rand.Next(1, 10)
 
         Select Case OrderType
             Case 1, 2

@@ -14,7 +14,6 @@ Public Class frmUsers
 
     Private Sub mnuUsersNewUser_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuItemNewUser.Click
         Dim Username As String
-        Dim UserExists As Boolean
         Dim DatabaseFileName As String
         Dim DatabaseConnection As SqlCeConnection
         Dim DatabaseCommand As SqlCeCommand
@@ -85,7 +84,7 @@ Public Class frmUsers
                 DatabaseConnection.Open()
                 DatabaseStatement = "SELECT * FROM Users WHERE Username = @Username"
                 DatabaseCommand = New SqlCeCommand(DatabaseStatement, DatabaseConnection)
-                DatabaseCommand.Parameters.AddWithValue("@Username", lstUsers.Text.ToString)
+                DatabaseCommand.Parameters.AddWithValue("@Username", lstUsers.Text)
                 ' SELECT * with ExecuteScalar returns only the first column of the first row, so
                 ' this relies on that column being the user ID.
                 UserID = DatabaseCommand.ExecuteScalar
