@@ -53,29 +53,29 @@ Public Class frmFahrschule
                 Else
 
 
-                    Dim MaBusRight As Integer
+                    Dim StatsRight As Integer
                     Dim DatumWaehrend As String
                     Dim StatsGesamt As Integer
-                    Dim MaBusConn As SqlCeConnection = Nothing
-                    Dim ReadAllSchleife As SqlCeDataReader
+                    Dim StatsConn As SqlCeConnection = Nothing
+                    Dim PackStatsReader As SqlCeDataReader
                     Dim ComAddStat As SqlCeCommand
-                    Dim strSQLAlles As String
+                    Dim strSql As String
                     Dim StatsWrong As Integer
                     Dim StatsRatio As Integer
 
-                    Dim MaBusDatenbank As String = AppDir & "\Stats.sdf"
-                    MaBusConn = New SqlCeConnection("Data Source=" & MaBusDatenbank)
-                    MaBusConn.Open()
+                    Dim StatsDatabaseFileName As String = AppDir & "\Stats.sdf"
+                    StatsConn = New SqlCeConnection("Data Source=" & StatsDatabaseFileName)
+                    StatsConn.Open()
 
-                    strSQLAlles = "SELECT StatsRight, StatsGesamt FROM Stats WHERE QuestionCat = 'QuestionPackStats' AND QuestionFile = @QuestionFile AND UserID= @UserID"
+                    strSql = "SELECT StatsRight, StatsGesamt FROM Stats WHERE QuestionCat = 'QuestionPackStats' AND QuestionFile = @QuestionFile AND UserID= @UserID"
 
-                    ComAddStat = New SqlCeCommand(strSQLAlles, MaBusConn)
+                    ComAddStat = New SqlCeCommand(strSql, StatsConn)
                     ' A file name of Nothing is sent as an empty string, so the parameter always
                     ' has a value.
                     ComAddStat.Parameters.AddWithValue("@QuestionFile", If(Config.QuestionFileName, ""))
                     ComAddStat.Parameters.AddWithValue("@UserID", CStr(Config.CurrentUserID))
-                    ReadAllSchleife = ComAddStat.ExecuteReader()
-                    ReadAllSchleife.Read()
+                    PackStatsReader = ComAddStat.ExecuteReader()
+                    PackStatsReader.Read()
 
 
                     If CheckQuestionPackPassed() = True Then
@@ -83,26 +83,26 @@ Public Class frmFahrschule
                         MsgBox("You got it!" & vbNewLine & "Wrong Questions: " & QuestionPackWrongQuestions & vbNewLine & "Mistake Points: " & QuestionPackMistakePoints & vbNewLine, , "Passed!")
                         ' A pass adds one to both right and total. A fail adds one to the total
                         ' only.
-                        MaBusRight = ReadAllSchleife("StatsRight") + 1
-                        StatsGesamt = ReadAllSchleife("StatsGesamt") + 1
+                        StatsRight = PackStatsReader("StatsRight") + 1
+                        StatsGesamt = PackStatsReader("StatsGesamt") + 1
                     Else
 
                         MsgBox("Ohh dear! Try again!" & vbNewLine & "Wrong Questions: " & QuestionPackWrongQuestions & vbNewLine & "Mistake Points: " & QuestionPackMistakePoints & vbNewLine, , "Not passed!")
-                        MaBusRight = ReadAllSchleife("StatsRight")
-                        StatsGesamt = ReadAllSchleife("StatsGesamt") + 1
+                        StatsRight = PackStatsReader("StatsRight")
+                        StatsGesamt = PackStatsReader("StatsGesamt") + 1
                     End If
                     ' For example, 3 right of 5 total gives 2 wrong and a ratio of Int(0.6 * 100)
                     ' = 60. The total is at least 1 here when the stored total is not negative.
-                    StatsWrong = StatsGesamt - MaBusRight
-                    StatsRatio = Int((MaBusRight / StatsGesamt) * 100)
+                    StatsWrong = StatsGesamt - StatsRight
+                    StatsRatio = Int((StatsRight / StatsGesamt) * 100)
                     ' An eight-digit year-month-day string, so stored dates sort as text.
                     DatumWaehrend = Date.Today.ToString("yyyyMMdd")
-                    strSQLAlles = "UPDATE Stats SET StatsRight = '" & MaBusRight & "', StatsWrong = '" & StatsWrong & "', StatsGesamt = '" & StatsGesamt & "', StatsRatio = '" & StatsRatio & "', CurrentDate = '" & DatumWaehrend & "' WHERE QuestionCat = 'QuestionPackStats' AND QuestionFile = @QuestionFile AND UserID= @UserID"
-                    ComAddStat = New SqlCeCommand(strSQLAlles, MaBusConn)
+                    strSql = "UPDATE Stats SET StatsRight = '" & StatsRight & "', StatsWrong = '" & StatsWrong & "', StatsGesamt = '" & StatsGesamt & "', StatsRatio = '" & StatsRatio & "', CurrentDate = '" & DatumWaehrend & "' WHERE QuestionCat = 'QuestionPackStats' AND QuestionFile = @QuestionFile AND UserID= @UserID"
+                    ComAddStat = New SqlCeCommand(strSql, StatsConn)
                     ComAddStat.Parameters.AddWithValue("@QuestionFile", If(Config.QuestionFileName, ""))
                     ComAddStat.Parameters.AddWithValue("@UserID", CStr(Config.CurrentUserID))
                     ComAddStat.ExecuteNonQuery()
-                    MaBusConn.Close()
+                    StatsConn.Close()
                     frmMain.Show()
                     Me.Visible = False
                 End If
@@ -163,11 +163,11 @@ Public Class frmFahrschule
 
     Private Sub MenuLoadQuestion_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuLoadQuestion.Click
 
-        Dim intWhichQuestion As String
+        Dim strWhichQuestion As String
 
-        intWhichQuestion = InputBox("1 - 1467", "QuestionToGUI by ID", 1)
-        If intWhichQuestion <> "" Then
-            QuestionToGUI(intWhichQuestion)
+        strWhichQuestion = InputBox("1 - 1467", "QuestionToGUI by ID", 1)
+        If strWhichQuestion <> "" Then
+            QuestionToGUI(strWhichQuestion)
         End If
 
     End Sub
