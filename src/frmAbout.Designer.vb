@@ -19,15 +19,15 @@ Partial Class frmAbout
     'No lo modifique con el editor de código.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.tmrDirectX = New System.Windows.Forms.Timer()
+        Me.tmrTyping = New System.Windows.Forms.Timer()
         Me.btnClose = New System.Windows.Forms.Button()
         Me.btnCatch = New System.Windows.Forms.Button()
-        Me.picTest = New System.Windows.Forms.PictureBox()
+        Me.picScreen = New System.Windows.Forms.PictureBox()
         Me.SuspendLayout()
         '
-        'tmrDirectX
+        'tmrTyping
         '
-        Me.tmrDirectX.Interval = 150
+        Me.tmrTyping.Interval = 150
         '
         'btnClose
         '
@@ -49,13 +49,13 @@ Partial Class frmAbout
         Me.btnCatch.TabIndex = 0
         Me.btnCatch.Text = "Button1"
         '
-        'picTest
+        'picScreen
         '
-        Me.picTest.BackColor = System.Drawing.Color.Black
-        Me.picTest.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.picTest.Location = New System.Drawing.Point(0, 0)
-        Me.picTest.Name = "picTest"
-        Me.picTest.Size = New System.Drawing.Size(240, 320)
+        Me.picScreen.BackColor = System.Drawing.Color.Black
+        Me.picScreen.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.picScreen.Location = New System.Drawing.Point(0, 0)
+        Me.picScreen.Name = "picScreen"
+        Me.picScreen.Size = New System.Drawing.Size(240, 320)
         '
         'frmAbout
         '
@@ -65,7 +65,7 @@ Partial Class frmAbout
         Me.BackColor = System.Drawing.Color.DimGray
         Me.ClientSize = New System.Drawing.Size(240, 320)
         Me.Controls.Add(Me.btnClose)
-        Me.Controls.Add(Me.picTest)
+        Me.Controls.Add(Me.picScreen)
         Me.Controls.Add(Me.btnCatch)
         Me.Location = New System.Drawing.Point(0, 0)
         Me.Name = "frmAbout"
@@ -75,9 +75,9 @@ Partial Class frmAbout
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents tmrDirectX As System.Windows.Forms.Timer
+    Friend WithEvents tmrTyping As System.Windows.Forms.Timer
     Friend WithEvents lblAbout As System.Windows.Forms.TextBox
     Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents btnCatch As System.Windows.Forms.Button
-    Friend WithEvents picTest As PictureBox
+    Friend WithEvents picScreen As PictureBox
 End Class

@@ -6,7 +6,7 @@ Public Class frmAbout
     Dim DrawText As String
     Dim BackBuffer As Graphics
     Dim TempImage As Image
-    Private Sub tmrDirectX_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrDirectX.Tick
+    Private Sub tmrTyping_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrTyping.Tick
         Try
             Dim LineFeed As Integer = InStr(CurrentAboutPosition, AboutText, vbCrLf)
             Dim NextSlow As Integer = InStr(CurrentAboutPosition, AboutText, "&")
@@ -59,7 +59,7 @@ Public Class frmAbout
                 AboutText = AboutTextComplete
                 CurrentAboutPosition = 1
             End If
-            TempImage = New Bitmap(picTest.Width, picTest.Height)
+            TempImage = New Bitmap(picScreen.Width, picScreen.Height)
             BackBuffer = Graphics.FromImage(TempImage) 'TempImage be used as the drawing surface
             Dim fnt As Font = New Font("Courier New", 8, FontStyle.Bold)
             Dim brush As Brush = New SolidBrush(Color.Green)
@@ -68,10 +68,10 @@ Public Class frmAbout
             fnt.Dispose()
             brush.Dispose()
             ' The last tick's image is released once the new one is shown.
-            Dim OldImage As Image = picTest.Image
-            picTest.Image = TempImage
+            Dim OldImage As Image = picScreen.Image
+            picScreen.Image = TempImage
             If OldImage IsNot Nothing Then OldImage.Dispose()
-            picTest.Refresh()
+            picScreen.Refresh()
         Catch
         End Try
     End Sub
@@ -80,7 +80,7 @@ Public Class frmAbout
         frmMain.Show()
         Me.Hide()
         ' This stops the timer so the text does not keep typing while the form is hidden.
-        tmrDirectX.Enabled = False
+        tmrTyping.Enabled = False
     End Sub
     Private Sub lblAbout_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
         btnCatch.Focus()

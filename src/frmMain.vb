@@ -65,7 +65,7 @@ Public Class frmMain
         AboutText = AboutTextComplete
 
         ' The timer is enabled last, so its first tick sees the reset position, count and range.
-        frmAbout.tmrDirectX.Enabled = True
+        frmAbout.tmrTyping.Enabled = True
     End Sub
 
     Private Sub btnPlates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPlates.Click

@@ -45,17 +45,17 @@ Public Class MenuFormsTests
         Run(Sub()
                 Dim about As frmAbout = AppForms.frmAbout
                 AppForms.frmMain.btnAbout.PerformClick()
-                Assert.True(about.tmrDirectX.Enabled)
+                Assert.True(about.tmrTyping.Enabled)
                 For tick As Integer = 1 To 5
-                    Raise(about.tmrDirectX, "OnTick", EventArgs.Empty)
+                    Raise(about.tmrTyping, "OnTick", EventArgs.Empty)
                 Next
                 Assert.True(about.CurrentAboutPosition > 1)
-                Dim typed As Bitmap = CType(about.picTest.Image, Bitmap)
+                Dim typed As Bitmap = CType(about.picScreen.Image, Bitmap)
                 Assert.Contains(Enumerable.Range(0, typed.Width), Function(x) Enumerable.Range(0, 20).Any(Function(y) typed.GetPixel(x, y).G > 100))
 
                 about.btnClose.PerformClick()
                 Assert.False(about.Visible)
-                Assert.False(about.tmrDirectX.Enabled)
+                Assert.False(about.tmrTyping.Enabled)
             End Sub)
     End Sub
 
