@@ -105,9 +105,9 @@ Module Config_Functions
 
         While r.Read
             '' Define Config - Select ConfigName
-            Dim dataColumn As Object = r("ConfigName")
+            Dim ConfigName As Object = r("ConfigName")
 
-            Select Case dataColumn
+            Select Case ConfigName
                 Case "Classes"
                     ' Option holds the classes separated by ";", so "B;A" gives two entries.
                     ClassList = Split(r("Option"), ";")

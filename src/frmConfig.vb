@@ -1,5 +1,3 @@
-Imports PublicVars_Structures
-
 Public Class frmConfig
 
     ''' <summary>
@@ -40,7 +38,7 @@ Public Class frmConfig
         Dim Con As System.Data.SqlServerCe.SqlCeConnection = Nothing
         Dim DR As System.Data.SqlServerCe.SqlCeDataReader
         Dim CMD As System.Data.SqlServerCe.SqlCeCommand
-        Dim S As String
+        Dim strSql As String
 
         Dim SQLFile As String = AppDir & "\Catalogs\" & cmbUserDatabase.Text
 
@@ -56,13 +54,13 @@ Public Class frmConfig
 
         ' Starts empty, so that no information of the last catalogue is shown for this one.
         PublicVars_Structures.TempDatabase = New MyDatabase()
-        S = "SELECT * FROM Config"
-        CMD = New System.Data.SqlServerCe.SqlCeCommand(S, Con)
+        strSql = "SELECT * FROM Config"
+        CMD = New System.Data.SqlServerCe.SqlCeCommand(strSql, Con)
         DR = CMD.ExecuteReader
 
         Do While DR.Read()
-            Dim R As Object = DR("ConfigName")
-            If R = "Classes" Then
+            Dim ConfigName As Object = DR("ConfigName")
+            If ConfigName = "Classes" Then
                 ' The class list is semicolon-separated; "A;B;C" gives three entries.
                 PublicVars_Structures.ClassList = Split(DR("Option"), ";")
                 cmbUserClass.Items().Clear()
@@ -74,13 +72,13 @@ Public Class frmConfig
                 If cmbUserClass.SelectedItem = "" Then
                     cmbUserClass.SelectedIndex = 0
                 End If
-            ElseIf R = "CreatorName" Then
+            ElseIf ConfigName = "CreatorName" Then
                 PublicVars_Structures.TempDatabase.CreatorName = DR("Option")
-            ElseIf R = "CreatorAbout" Then
+            ElseIf ConfigName = "CreatorAbout" Then
                 PublicVars_Structures.TempDatabase.CreatorAbout = DR("Option")
-            ElseIf R = "QuestionsName" Then
+            ElseIf ConfigName = "QuestionsName" Then
                 PublicVars_Structures.TempDatabase.QuestionsName = DR("Option")
-            ElseIf R = "QuestionsInformation" Then
+            ElseIf ConfigName = "QuestionsInformation" Then
                 PublicVars_Structures.TempDatabase.QuestionsInformation = DR("Option")
             End If
             ' Each Config row advances the splash progress bar by one.

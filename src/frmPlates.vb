@@ -32,7 +32,7 @@ Public Class frmPlates
             Dim LicConn As SqlCeConnection
             Dim LicReader As SqlCeDataReader
             Dim LicCmd As SqlCeCommand
-            Dim sNewConn As String
+            Dim sCatalogFile As String
 
             ' Show what we're doing...
             Dim sText As New StringBuilder
@@ -46,10 +46,10 @@ Public Class frmPlates
             'clear our connection variable on every pass
             LicConn = Nothing
 
-            sNewConn = AppDir & "\Catalogs\" & Config.QuestionFileName
+            sCatalogFile = AppDir & "\Catalogs\" & Config.QuestionFileName
 
             ' Now, lets execute our reader
-            LicConn = New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & sNewConn)
+            LicConn = New System.Data.SqlServerCe.SqlCeConnection("Data Source=" & sCatalogFile)
 
             ' Set up a search query for both licence plates and cities
             sLicSql = "SELECT * FROM LicencePlates WHERE LicencePlate LIKE @plate OR City LIKE @city ORDER BY LicencePlate ASC"
